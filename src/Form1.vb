@@ -35,12 +35,12 @@ Public Class Form1
         CookieProgress.Minimum = 0
         CookieProgress.Value = 1
 
-        Dim CookieDIR As New System.IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.Cookies))
+        Dim CookieDIR As New System.IO.DirectoryInfo(CookieFolder())
         If CookieDIR.Exists Then
             ' Once reached, this stays active for the rest of the handler, so any later error,
             ' including in the size checks, is passed over silently.
             On Error Resume Next
-            Kill(Environment.GetFolderPath(Environment.SpecialFolder.Cookies) & "*.txt*")
+            Kill(CookieFolder() & "\*.txt*")
             CookieProgress.Value = 2
         End If
         Dim LocLowDIR As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\")
@@ -71,11 +71,11 @@ Public Class Form1
 
         ' The measuring below repeats CookieChk step for step, so change both together.
         CookieProgress.Value = 5
-        Dim FirstCookieDIR As New System.IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.Cookies))
+        Dim FirstCookieDIR As New System.IO.DirectoryInfo(CookieFolder())
         If FirstCookieDIR.Exists Then
             Dim Cookies As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
             Dim FilesSIZE As Single
-            Cookies = My.Computer.FileSystem.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.Cookies))
+            Cookies = My.Computer.FileSystem.GetFiles(CookieFolder())
             TotalOfCache += CType((Cookies.Count()), String)
             FilesSIZE = CType((Cookies.Count()), String)
         End If
@@ -148,21 +148,31 @@ Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' The Cookies special folder; where the system names none, as Mono outside Windows, the folder
+    ''' Windows 7 keeps it in under appdata.
+    ''' </summary>
+    Private Function CookieFolder() As String
+        CookieFolder = Environment.GetFolderPath(Environment.SpecialFolder.Cookies)
+        If CookieFolder = "" Then CookieFolder = Environment.GetEnvironmentVariable("appdata") & "\Microsoft\Windows\Cookies"
+    End Function
+
+    ''' <summary>
     ''' Same measurement as the end of the click handler, without deleting files or touching the
     ''' bar.
     ''' </summary>
     Function CookieChk()
         Dim TotalOfCache As Single = 0.0
-        Dim FirstCookieDIR As New System.IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.Cookies))
+        Dim FirstCookieDIR As New System.IO.DirectoryInfo(CookieFolder())
         If FirstCookieDIR.Exists Then
             Dim Cookies As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
             Dim FilesSIZE As Single
-            Cookies = My.Computer.FileSystem.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.Cookies))
+            Cookies = My.Computer.FileSystem.GetFiles(CookieFolder())
             TotalOfCache += CType((Cookies.Count()), String)
             FilesSIZE = CType((Cookies.Count()), String)
         End If
         Dim LocLowFile As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\")
         If LocLowFile.Exists Then
+            On Error Resume Next
             Dim LocLowSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\jnlp.lst")
             TotalOfCache += LocLowSIZE.Length
             Dim LocLowRET As Single
