@@ -26,6 +26,7 @@ Partial Class Form1
         Me.CookieProgress = New System.Windows.Forms.ProgressBar()
         Me.ClearButton = New System.Windows.Forms.Button()
         Me.AboutButton = New System.Windows.Forms.Button()
+        Me.OnlineChk = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'CookieProgress
@@ -53,12 +54,22 @@ Partial Class Form1
         Me.AboutButton.Text = "?"
         Me.AboutButton.UseVisualStyleBackColor = True
         '
+        'OnlineChk
+        '
+        Me.OnlineChk.Location = New System.Drawing.Point(12, 79)
+        Me.OnlineChk.Name = "OnlineChk"
+        Me.OnlineChk.Size = New System.Drawing.Size(66, 20)
+        Me.OnlineChk.TabIndex = 3
+        Me.OnlineChk.Text = "Settings"
+        Me.OnlineChk.UseVisualStyleBackColor = True
+        '
         'Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AutoValidate = System.Windows.Forms.AutoValidate.EnablePreventFocusChange
         Me.ClientSize = New System.Drawing.Size(322, 104)
+        Me.Controls.Add(Me.OnlineChk)
         Me.Controls.Add(Me.AboutButton)
         Me.Controls.Add(Me.ClearButton)
         Me.Controls.Add(Me.CookieProgress)
@@ -74,4 +85,5 @@ Partial Class Form1
     Friend WithEvents CookieProgress As System.Windows.Forms.ProgressBar
     Friend WithEvents ClearButton As System.Windows.Forms.Button
     Friend WithEvents AboutButton As System.Windows.Forms.Button
+    Friend WithEvents OnlineChk As System.Windows.Forms.Button
 End Class

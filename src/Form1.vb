@@ -221,7 +221,7 @@ Public Class Form1
         End If
     End Function
 
-    Private Sub OnlineChk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnlineChk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnlineChk.Click
         Settings.Show()
     End Sub
 
