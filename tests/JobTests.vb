@@ -51,7 +51,7 @@ Public Class JobTests
         Return message
     End Function
 
-    Private Function Control(ByVal name As String) As Control
+    Private Function FormControl(ByVal name As String) As Control
         Return form.Controls(name)
     End Function
 
@@ -62,7 +62,7 @@ Public Class JobTests
         Put(Java & "jnlp.lst", 500)
         Assert.Null(Start())
         Assert.Equal("503" & Title, form.Text)
-        Assert.True(Control("ClearButton").Enabled)
+        Assert.True(FormControl("ClearButton").Enabled)
     End Sub
 
     <Theory, InlineData(False), InlineData(True)>
@@ -71,8 +71,8 @@ Public Class JobTests
         If afterDelete Then IO.Directory.CreateDirectory(IO.Path.Combine(profile, Java))
         Start()
         Assert.Equal("0" & Title, form.Text)
-        Assert.False(Control("ClearButton").Enabled)
-        Assert.Equal("No Files", Control("ClearButton").Text)
+        Assert.False(FormControl("ClearButton").Enabled)
+        Assert.Equal("No Files", FormControl("ClearButton").Text)
     End Sub
 
     <Fact>
@@ -83,12 +83,12 @@ Public Class JobTests
         Put(Java & "Deployment/log/x.trace")
         Put(Java & "Deployment/log/cache/x.log")
         Start()
-        CType(Control("ClearButton"), Button).PerformClick()
+        CType(FormControl("ClearButton"), Button).PerformClick()
         Assert.Equal({IO.Path.Combine(profile, Cookies & "index.dat")}, IO.Directory.GetFiles(profile, "*", IO.SearchOption.AllDirectories))
-        Assert.Equal(6, CType(Control("CookieProgress"), ProgressBar).Value)
+        Assert.Equal(6, CType(FormControl("CookieProgress"), ProgressBar).Value)
         Assert.Equal("0" & Title, form.Text)
-        Assert.False(Control("ClearButton").Enabled)
-        Assert.Equal("No Files", Control("ClearButton").Text)
+        Assert.False(FormControl("ClearButton").Enabled)
+        Assert.Equal("No Files", FormControl("ClearButton").Text)
     End Sub
 
     <Theory, InlineData("1", "Read me"), InlineData("0", Nothing)>
@@ -109,7 +109,7 @@ Public Class JobTests
     <Fact>
     Public Sub AboutOpensAndItsOkClosesItAlone()
         Start()
-        CType(Control("AboutButton"), Button).PerformClick()
+        CType(FormControl("AboutButton"), Button).PerformClick()
         Dim about As Form = Application.OpenForms("About")
         Assert.NotNull(about)
         CType(about.Controls("CloseButton"), Button).PerformClick()
@@ -120,7 +120,7 @@ Public Class JobTests
     <Fact>
     Public Sub SettingsOpensFixedInSize()
         Start()
-        CType(Control("OnlineChk"), Button).PerformClick()
+        CType(FormControl("OnlineChk"), Button).PerformClick()
         Dim settings As Form = Application.OpenForms("Settings")
         Assert.IsType(Of Delete_My_Cookies.Settings)(settings)
         Assert.Equal(settings.MinimumSize, settings.MaximumSize)
