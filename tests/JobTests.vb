@@ -31,7 +31,7 @@ Public Class JobTests
 
     ''' <summary>
     ''' Shows the form, so that it loads, and returns the message of a Please Read box shown
-    ''' meanwhile, closing it, or Nothing.
+    ''' meanwhile, closing it, or Nothing. Mono's message box keeps its text in msgbox_text.
     ''' </summary>
     Private Function Start() As String
         Dim message As String = Nothing
