@@ -76,23 +76,23 @@ Public Class Form1
             Dim Cookies As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
             Dim FilesSIZE As Single
             Cookies = My.Computer.FileSystem.GetFiles(CookieFolder())
-            TotalOfCache += CType((Cookies.Count()), String)
+            TotalOfCache += FilesLength(CookieFolder(), "*.txt*") / 1024
             FilesSIZE = CType((Cookies.Count()), String)
         End If
         Dim LocLowFile As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\")
         If LocLowFile.Exists Then
             Dim LocLowSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\jnlp.lst")
-            TotalOfCache += LocLowSIZE.Length
+            TotalOfCache += LocLowSIZE.Length / 1024
             Dim LocLowRET As Single
             LocLowRET = LocLowSIZE.Length
         End If
         Dim SecondJavaWS As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("appdata") & "\Sun\Java\Deployment\Cache\https\")
         If SecondJavaWS.Exists Then
             On Error Resume Next
-            Dim CacheSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("appdata") & "\Sun\Java\Deployment\Cache\https\*.cache*")
+            Dim CacheSIZE = FilesLength(Environment.GetEnvironmentVariable("appdata") & "\Sun\Java\Deployment\Cache\https\", "*.cache*")
             Dim TotalCache As Single
             ' Up to 1 KB counts as zero; above that the fraction is kept, so 3000 bytes adds 2.93.
-            TotalCache = CacheSIZE.Length / 1024
+            TotalCache = CacheSIZE / 1024
             If TotalCache <= 1 Then
                 TotalCache = 0
                 TotalOfCache += TotalCache
@@ -103,11 +103,11 @@ Public Class Form1
         Dim JavaLogsFile As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\")
         If JavaLogsFile.Exists Then
             On Error Resume Next
-            Dim TraceSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\*.trace*")
+            Dim TraceSIZE = FilesLength(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\", "*.trace*")
             Dim TotalTrace As Single
             ' Rounded before the 1 KB cutoff: 1500 bytes rounds to 1 and is dropped, while 2560
             ' bytes is 2.5, rounds to even and adds 2.
-            TotalTrace = Math.Round(TraceSIZE.Length / 1024)
+            TotalTrace = Math.Round(TraceSIZE / 1024)
             If TotalTrace <= 1 Then
                 TotalTrace = 0
                 TotalOfCache += TotalTrace
@@ -118,10 +118,10 @@ Public Class Form1
         Dim JavaLogsFile2 As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\cache\")
         If JavaLogsFile2.Exists Then
             On Error Resume Next
-            Dim LogSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\cache\*.log*")
+            Dim LogSIZE = FilesLength(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\cache\", "*.log*")
             Dim TotalLog As Single
             ' There is no cutoff here, so 1000 bytes rounds to 1 and still counts.
-            TotalLog = Math.Round(LogSIZE.Length / 1024)
+            TotalLog = Math.Round(LogSIZE / 1024)
             TotalOfCache += TotalLog
         End If
 
@@ -157,6 +157,15 @@ Public Class Form1
     End Function
 
     ''' <summary>
+    ''' The bytes of the files in a folder whose names match a wildcard.
+    ''' </summary>
+    Private Function FilesLength(ByVal Folder As String, ByVal Pattern As String) As Long
+        For Each FoundFile As System.IO.FileInfo In New System.IO.DirectoryInfo(Folder).GetFiles(Pattern)
+            FilesLength += FoundFile.Length
+        Next
+    End Function
+
+    ''' <summary>
     ''' Same measurement as the end of the click handler, without deleting files or touching the
     ''' bar.
     ''' </summary>
@@ -167,23 +176,23 @@ Public Class Form1
             Dim Cookies As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
             Dim FilesSIZE As Single
             Cookies = My.Computer.FileSystem.GetFiles(CookieFolder())
-            TotalOfCache += CType((Cookies.Count()), String)
+            TotalOfCache += FilesLength(CookieFolder(), "*.txt*") / 1024
             FilesSIZE = CType((Cookies.Count()), String)
         End If
         Dim LocLowFile As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\")
         If LocLowFile.Exists Then
             On Error Resume Next
             Dim LocLowSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\jnlp.lst")
-            TotalOfCache += LocLowSIZE.Length
+            TotalOfCache += LocLowSIZE.Length / 1024
             Dim LocLowRET As Single
             LocLowRET = LocLowSIZE.Length
         End If
         Dim SecondJavaWS As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("appdata") & "\Sun\Java\Deployment\Cache\https\")
         If SecondJavaWS.Exists Then
             On Error Resume Next
-            Dim CacheSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("appdata") & "\Sun\Java\Deployment\Cache\https\*.cache*")
+            Dim CacheSIZE = FilesLength(Environment.GetEnvironmentVariable("appdata") & "\Sun\Java\Deployment\Cache\https\", "*.cache*")
             Dim TotalCache As Single
-            TotalCache = CacheSIZE.Length / 1024
+            TotalCache = CacheSIZE / 1024
             If TotalCache <= 1 Then
                 TotalCache = 0
                 TotalOfCache += TotalCache
@@ -194,9 +203,9 @@ Public Class Form1
         Dim JavaLogsFile As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\")
         If JavaLogsFile.Exists Then
             On Error Resume Next
-            Dim TraceSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\*.trace*")
+            Dim TraceSIZE = FilesLength(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\", "*.trace*")
             Dim TotalTrace As Single
-            TotalTrace = Math.Round(TraceSIZE.Length / 1024)
+            TotalTrace = Math.Round(TraceSIZE / 1024)
             If TotalTrace <= 1 Then
                 TotalTrace = 0
                 TotalOfCache += TotalTrace
@@ -207,9 +216,9 @@ Public Class Form1
         Dim JavaLogsFile2 As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\cache\")
         If JavaLogsFile2.Exists Then
             On Error Resume Next
-            Dim LogSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\cache\*.log*")
+            Dim LogSIZE = FilesLength(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\Deployment\log\cache\", "*.log*")
             Dim TotalLog As Single
-            TotalLog = Math.Round(LogSIZE.Length / 1024)
+            TotalLog = Math.Round(LogSIZE / 1024)
             TotalOfCache += TotalLog
         End If
         If TotalOfCache <= 1 Then

@@ -56,12 +56,15 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub StartMeasuresCookiesAndJnlpList()
+    Public Sub StartMeasuresCookiesAndJavaCachesInKb()
         ' No server listens, so this also shows that a failed announcement is passed over.
-        Put(Cookies & "a.txt") : Put(Cookies & "b.txt") : Put(Cookies & "c.txt")
-        Put(Java & "jnlp.lst", 500)
+        Put(Cookies & "a.txt", 2048) : Put(Cookies & "b.txt", 2048) : Put(Cookies & "c.txt", 2048) : Put(Cookies & "index.dat")
+        Put(Java & "jnlp.lst", 1024)
+        Put("AppData/Roaming/Sun/Java/Deployment/Cache/https/x.cache", 3072)
+        Put(Java & "Deployment/log/x.trace", 3072)
+        Put(Java & "Deployment/log/cache/x.log", 2048)
         Assert.Null(Start())
-        Assert.Equal("503" & Title, form.Text)
+        Assert.Equal("15" & Title, form.Text)
         Assert.True(FormControl("ClearButton").Enabled)
     End Sub
 
@@ -78,7 +81,7 @@ Public Class JobTests
     <Fact>
     Public Sub DeleteCookiesRemovesCookiesAndJavaCaches()
         Put(Cookies & "a.txt") : Put(Cookies & "b.txt") : Put(Cookies & "index.dat")
-        Put(Java & "jnlp.lst", 500)
+        Put(Java & "jnlp.lst", 2048)
         Put("AppData/Roaming/Sun/Java/Deployment/Cache/https/x.cache")
         Put(Java & "Deployment/log/x.trace")
         Put(Java & "Deployment/log/cache/x.log")
