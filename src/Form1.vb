@@ -252,10 +252,13 @@ Public Class Form1
         Dim stream1 As IO.Stream = response1.GetResponseStream() 'stream of data
         Dim sr1 As New IO.StreamReader(stream1) 'Reads the stream of data
         Dim readvalue As String = sr1.ReadLine().ToString()
-        ' CDbl parses the reply with the current culture.
-        If CDbl(readvalue) > 0 Then
+        ' CDbl parses the reply with the current culture; a reply it can't read leaves the flag off.
+        Dim ShowMessage As Boolean = CDbl(readvalue) > 0
+        If ShowMessage Then
             MsgBox("" + sr.ReadLine().ToString() + "", MsgBoxStyle.Information, "Please Read")
         End If
+        response.Close()
+        response1.Close()
     End Function
 
 End Class
