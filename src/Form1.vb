@@ -17,14 +17,13 @@ Public Class Form1
     ''' </summary>
     Declare Function GetUserName Lib "advapi32.dll" Alias "GetUserNameA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
     Public Function GetUserName() As String
-        Dim lResult As Integer
         Dim sBuffer As String
         Dim lSize As Integer
         ' 50 characters are offered, and the name is taken up to the first null character the API
         ' writes.
         sBuffer = New String(" ", 50)
         lSize = 50
-        lResult = GetUserName(sBuffer, lSize)
+        GetUserName(sBuffer, lSize)
         GetUserName = sBuffer.Substring(0, sBuffer.IndexOf(Chr(0)))
     End Function
 
@@ -73,18 +72,12 @@ Public Class Form1
         CookieProgress.Value = 5
         Dim FirstCookieDIR As New System.IO.DirectoryInfo(CookieFolder())
         If FirstCookieDIR.Exists Then
-            Dim Cookies As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-            Dim FilesSIZE As Single
-            Cookies = My.Computer.FileSystem.GetFiles(CookieFolder())
             TotalOfCache += FilesLength(CookieFolder(), "*.txt*") / 1024
-            FilesSIZE = CType((Cookies.Count()), String)
         End If
         Dim LocLowFile As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\")
         If LocLowFile.Exists Then
             Dim LocLowSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\jnlp.lst")
             TotalOfCache += LocLowSIZE.Length / 1024
-            Dim LocLowRET As Single
-            LocLowRET = LocLowSIZE.Length
         End If
         Dim SecondJavaWS As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("appdata") & "\Sun\Java\Deployment\Cache\https\")
         If SecondJavaWS.Exists Then
@@ -173,19 +166,13 @@ Public Class Form1
         Dim TotalOfCache As Single = 0.0
         Dim FirstCookieDIR As New System.IO.DirectoryInfo(CookieFolder())
         If FirstCookieDIR.Exists Then
-            Dim Cookies As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-            Dim FilesSIZE As Single
-            Cookies = My.Computer.FileSystem.GetFiles(CookieFolder())
             TotalOfCache += FilesLength(CookieFolder(), "*.txt*") / 1024
-            FilesSIZE = CType((Cookies.Count()), String)
         End If
         Dim LocLowFile As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\")
         If LocLowFile.Exists Then
             On Error Resume Next
             Dim LocLowSIZE = My.Computer.FileSystem.GetFileInfo(Environment.GetEnvironmentVariable("userprofile") & "\AppData\LocalLow\Sun\Java\jnlp.lst")
             TotalOfCache += LocLowSIZE.Length / 1024
-            Dim LocLowRET As Single
-            LocLowRET = LocLowSIZE.Length
         End If
         Dim SecondJavaWS As New System.IO.DirectoryInfo(Environment.GetEnvironmentVariable("appdata") & "\Sun\Java\Deployment\Cache\https\")
         If SecondJavaWS.Exists Then
