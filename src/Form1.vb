@@ -128,7 +128,7 @@ Public Class Form1
         Else
             ' The number is formatted with the current culture, so the decimal separator follows
             ' the user's settings.
-            Me.Text = "" + CType((TotalOfCache), String) + " Kb - Made by Alex Sample (Samplenick)" + ResourceAccessor.DevVersion()
+            Me.Text = CType(TotalOfCache, String) + " Kb - Made by Alex Sample (Samplenick)" + ResourceAccessor.DevVersion()
         End If
     End Sub
 
@@ -213,7 +213,7 @@ Public Class Form1
             ClearButton.Enabled = False
             ClearButton.Text = "No Files"
         Else
-            Me.Text = "" + CType((TotalOfCache), String) + " Kb - Made by Alex Sample (Samplenick)" + ResourceAccessor.DevVersion()
+            Me.Text = CType(TotalOfCache, String) + " Kb - Made by Alex Sample (Samplenick)" + ResourceAccessor.DevVersion()
         End If
     End Function
 
@@ -242,7 +242,7 @@ Public Class Form1
         ' CDbl parses the reply with the current culture; a reply it can't read leaves the flag off.
         Dim ShowMessage As Boolean = CDbl(readvalue) > 0
         If ShowMessage Then
-            MsgBox("" + sr.ReadLine().ToString() + "", MsgBoxStyle.Information, "Please Read")
+            MsgBox(sr.ReadLine().ToString(), MsgBoxStyle.Information, "Please Read")
         End If
         response.Close()
         response1.Close()
